@@ -62,6 +62,13 @@ Public Class Form1Tests
     End Function
 
     <Fact>
+    Public Sub TheProgramStartsAndStaysOpen()
+        Dim program = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PCDevTest.exe") & """")
+        Assert.False(program.WaitForExit(3000))
+        program.Kill()
+    End Sub
+
+    <Fact>
     Public Sub OpeningEnablesOnlyConnect()
         Assert.Equal("ConnectPublishCenter", EnabledButtons())
     End Sub
