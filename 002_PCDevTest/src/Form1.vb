@@ -73,6 +73,10 @@ Public Class Form1
 
         If OpenFileDialog.FileName <> "" Then
             t.AddDrawing(OpenFileDialog.FileName)
+            If Err.Number <> 0 Then
+                MsgBox(Err.Description)
+                Exit Sub
+            End If
             t.Rearrange()
             ExportPdf.Enabled = True
         End If
@@ -101,6 +105,7 @@ Public Class Form1
         t.Close()
         AddDrawing.Enabled = False
         ExportPdf.Enabled = False
+        closeTask.Enabled = False
 
     End Sub
 

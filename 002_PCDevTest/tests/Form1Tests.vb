@@ -111,7 +111,7 @@ Public Class Form1Tests
         Click("newTask")
         AddDrawing(Drawing("a.dwg"))
         Click("closeTask")
-        Assert.Equal("closeTask ConnectPublishCenter DisConnectPulishCenter newTask", EnabledButtons())
+        Assert.Equal("ConnectPublishCenter DisConnectPulishCenter newTask", EnabledButtons())
         Click("newTask")
         Dim b = Drawing("b.dwg")
         AddDrawing(b)
