@@ -65,11 +65,8 @@ Public Class Form1
 
         Tasks = PublishCenterApp.Tasks
 
-        Dim i As Int32
-        i = 0
-
         Dim t As Task
-        t = Tasks.Item(i)
+        t = Tasks.Item(0)
 
         If OpenFileDialog.FileName <> "" Then
             t.AddDrawing(OpenFileDialog.FileName)
@@ -98,10 +95,8 @@ Public Class Form1
 
         ' Remove the task that was created. 
         Tasks = PublishCenterApp.Tasks
-        Dim i As Int32
-        i = 0
         Dim t As Task
-        t = Tasks.Item(i)
+        t = Tasks.Item(0)
         t.Close()
         AddDrawing.Enabled = False
         ExportPdf.Enabled = False
