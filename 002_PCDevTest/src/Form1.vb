@@ -6,17 +6,11 @@ Public Class Form1
 
     Private Sub ExportPdf_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportPdf.Click
         Tasks = PublishCenterApp.Tasks
-        Dim i As Int32
-        i = 0
         Dim t As Task
         ' Always acts on the task at index 0.
-        t = Tasks.Item(i)
+        t = Tasks.Item(0)
         t.Rearrange()
-        Dim o As BPExportOption
-        i = 1
-        ' The export option is set from the integer 1, not from a named member.
-        o = i
-        t.Export(o)
+        t.Export(vbpExportOptionPDF)
     End Sub
 
     Dim PublishCenterApp As PublishCenterLib.PublishCenterApplication
